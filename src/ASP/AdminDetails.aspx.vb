@@ -17,6 +17,7 @@ Namespace ASP
     <System.Runtime.CompilerServices.CompilerGlobalScope()>
     Public Class admindetails_aspx
         Inherits Global.AdminDetails
+        Implements System.Web.SessionState.IRequiresSessionState
 
         ''' <summary>
         ''' Shared by every instance. The first instance constructed loads the string resource and
