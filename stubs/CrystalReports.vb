@@ -49,7 +49,7 @@ Namespace Global.CrystalDecisions.CrystalReports.Engine
             Dim rows As DataTable = _data.Tables(0)
             lines.Add(String.Join(vbTab, rows.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName)))
             For Each row As DataRow In rows.Rows
-                lines.Add(String.Join(vbTab, row.ItemArray.Select(Function(v) Convert.ToString(v))))
+                lines.Add(String.Join(vbTab, row.ItemArray.Select(Function(v) If(TypeOf v Is Date, CDate(v).ToString("dd-MMM-yyyy"), Convert.ToString(v)))))
             Next
             Dim bytes As Byte()
             If format = CrystalDecisions.Shared.ExportFormatType.PortableDocFormat Then
