@@ -1,8 +1,8 @@
 ' Replacement for the client proxies of the bank's help-desk web service, which can't be had here.
 ' It answers the calls the page makes from its own data file, HelpDeskData.xml beside this file,
 ' which the HelpDeskDataFile app setting names, relative to the site's folder. The
-' transactions' dates are given in days before the date the site runs on; balances are computed
-' from the transactions up to that date.
+' transactions' dates are given in days before the date the site runs on, and balances are
+' computed from the transactions.
 
 Namespace Global.MelleLio.WsHelpDesk.Proxy
 
@@ -80,8 +80,8 @@ Namespace Global.MelleLio.WsHelpDesk.Proxy
             Dim host As DataTable = Table("Host", "HostAccountId:Int32", "HostConnectionString")
             Dim logins As DataRow() = Rows("Login", "LoginId", loginId)
             Dim clientId As Integer = If(logins.Length > 0, CInt(logins(0)("ClientId")), 0)
+            Dim owner As DataRow() = Rows("Client", "ClientId", clientId)
             For Each a In Rows("Account", "ClientId", clientId)
-                Dim owner As DataRow() = Rows("Client", "ClientId", clientId)
                 accounts.Rows.Add(a("AccountID"), a("OrgElementId"), a("FullAccountNumber"), a("AccountType"), a("BranchName"), a("BranchCode"), Balance(a("AccountID")), If(owner.Length > 0, owner(0)("ClientName"), ""), a("HeadName"))
             Next
             host.Rows.Add(clientId, Data.Tables("Host").Rows(0)("HostConnectionString"))
