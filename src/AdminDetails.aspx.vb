@@ -173,7 +173,7 @@ Partial Public Class AdminDetails
                 uxCustomerId.Enabled = True
                 UxAccountPanel.Visible = False
                 uxAccountdetailPnl.Visible = False
-                ViewState("accountid") = String.Empty
+                ViewState("AccountId") = String.Empty
                 uxCustomerId.Text = Nothing
                 Exit Sub
 
@@ -276,7 +276,7 @@ Partial Public Class AdminDetails
     Private Sub lnkLogout_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lnkLogout.Click
         Session.Clear()
         Session.Abandon()
-        ViewState("accountId") = ""
+        ViewState("AccountId") = ""
         Response.Redirect("~/login.aspx")
     End Sub
 
