@@ -1,5 +1,6 @@
 #!/usr/bin/env bash
-# Builds the site, starts it on a free local port, runs the tests against it, stops it and
+# Builds the site, starts it on a free local port and waits for the page to answer (so that
+# its first load is not shared by many tests), runs the tests against it, stops it and
 # closes with the line "N passed, N failed".
 set -euo pipefail
 here=$(cd "$(dirname "$0")" && pwd)
@@ -9,7 +10,7 @@ PORT=$port "$here/start.sh" > "$log" 2>&1 &
 site=$!
 trap 'kill -TERM $site 2>/dev/null; wait $site 2>/dev/null; rm -f "$log" "$log.tests"' EXIT
 for _ in $(seq 120); do
-  curl -sf -o /dev/null "http://127.0.0.1:$port/Login.aspx" && break
+  curl -sf -o /dev/null "http://127.0.0.1:$port/AdminDetails.aspx" && break
   kill -0 $site 2>/dev/null || { cat "$log"; exit 1; }
   sleep 1
 done
