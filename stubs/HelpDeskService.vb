@@ -144,8 +144,9 @@ Namespace Global.MelleLio.WsHelpDesk.Proxy
             Dim a As DataRow = Account(orgElementId, accountId)
             Dim first As Date = ParseDate(fromDate), last As Date = ParseDate(toDate)
             Dim ledger As DataTable = Table("Ledger", "Tr Date:DateTime", "Tr No", "Value Date:DateTime", "ModeOfTransaction", "Narration", "Cheque No", "Withdrawal:Decimal", "Deposit:Decimal", "Closing Balance")
-            Dim running As Decimal = Transactions(accountId).Where(Function(t) TransactionDate(t) < first).Sum(Function(t) Amount(t))
-            Dim inPeriod = Transactions(accountId).Where(Function(t) TransactionDate(t) >= first AndAlso TransactionDate(t) <= last).ToList()
+            Dim all As List(Of DataRow) = Transactions(accountId).ToList()
+            Dim running As Decimal = all.Where(Function(t) TransactionDate(t) < first).Sum(Function(t) Amount(t))
+            Dim inPeriod = all.Where(Function(t) TransactionDate(t) >= first AndAlso TransactionDate(t) <= last).ToList()
             If inPeriod.Count > 0 Then
                 ledger.Rows.Add(first, "", first, "", "Balance Brought Forward", "", DBNull.Value, DBNull.Value, Written(running))
             End If
@@ -153,7 +154,7 @@ Namespace Global.MelleLio.WsHelpDesk.Proxy
                 running += Amount(t)
                 ledger.Rows.Add(TransactionDate(t), t("TrNo"), TransactionDate(t), t("Mode"), t("Narration"), t("ChequeNo"), Nullable(t("Withdrawal")), Nullable(t("Deposit")), Written(running))
             Next
-            Dim current As Decimal = Balance(accountId)
+            Dim current As Decimal = all.Sum(Function(t) Amount(t))
             Dim summary As DataTable = Table("Summary", "Balance:Decimal", "UnPassedDb:Decimal", "UnPassedCr:Decimal", "WithdrawableAmount:Decimal")
             summary.Rows.Add(current, Val(a("UnPassedDb")), Val(a("UnPassedCr")), current - CDec(Val(a("UnPassedDb"))) - CDec(Val(a("UnclearedOutAmt"))))
             Dim uncleared As DataTable = Table("Uncleared", "UnclearedOutAmt:Decimal")
