@@ -158,6 +158,7 @@ Partial Public Class AdminDetails
                 Session.Add("Loginid", loginid)
 
                 Dim objDataSet As DataSet = proxyAuth.GetHdAccountsAndMenus(loginid, Session("ParentLoginId"))
+                proxyAuth.Close()
 
                 uxaccountdetailsGV.DataSource = objDataSet.Tables("Account")
                 uxaccountdetailsGV.DataBind()
@@ -166,6 +167,7 @@ Partial Public Class AdminDetails
                 uxMessageInfo.Text = ""
 
             Else
+                proxyAuth.Close()
 
                 uxMessageInfo.Visible = True
                 clear()
@@ -217,7 +219,7 @@ Partial Public Class AdminDetails
                             uxClientBalance.Text = Decimal.Parse(ds.Tables(0).Rows(0)("Balance")).ToString("#0.00")
                         End If
                     Else
-                        uxClientBalance.Text = "#0.00"
+                        uxClientBalance.Text = "0.00"
 
                     End If
                     uxClientAccountTitle.Text = ds.Tables(0).Rows(0)("HeadName").ToString()
@@ -248,6 +250,7 @@ Partial Public Class AdminDetails
 
                     Dim proxyAuth As New MelleLio.WsHelpDesk.Proxy.AuthenticationClient
                     Dim ds1 As DataSet = proxyAuth.getEmailID(ds.Tables(0).Rows(0)("ClientId").ToString())
+                    proxyAuth.Close()
                     If ds1.Tables.Count > 0 Then
                         If ds1.Tables(0).Rows.Count > 0 Then
                             uxClientEmail.Text = ds1.Tables(0).Rows(0)("Email").ToString()
@@ -417,6 +420,7 @@ Partial Public Class AdminDetails
             uxStatementGrid.DataBind()
             Dim proxyAuth As New MelleLio.WsHelpDesk.Proxy.AuthenticationClient
             Dim objDataSet As DataSet = proxyAuth.GetHdAccountsAndMenus(Session("Loginid"), Session("ParentLoginId"))
+            proxyAuth.Close()
 
             Dim accountView As New DataView(objDataSet.Tables("Account"), String.Format("AccountID={0}", ViewState("AccountId")), "", DataViewRowState.CurrentRows)
             Dim dtAccDetails As DataTable = accountView.ToTable()
@@ -492,6 +496,7 @@ Partial Public Class AdminDetails
 
 
                 End If
+                proxyClient.Close()
 
                 If (Not dataSourceLedgerReport Is Nothing AndAlso dataSourceLedgerReport.Tables.Count > 0 AndAlso dataSourceLedgerReport.Tables(0).Rows.Count > 0) Then
                     ViewState("Ledger") = dataSourceLedgerReport
@@ -646,31 +651,31 @@ Partial Public Class AdminDetails
 
             If (adds IsNot Nothing) Then
                 If (adds.Tables(0).Rows.Count > 0) Then
-                    If (Not String.IsNullOrEmpty(CType(adds.Tables(0).Rows(0)("Address"), String))) Then
+                    If (Not String.IsNullOrEmpty(adds.Tables(0).Rows(0)("Address").ToString())) Then
                         reportSettings.ReportParameter.Add("@Address", adds.Tables(0).Rows(0)("Address").ToString())
                     Else
                         reportSettings.ReportParameter.Add("@Address", String.Empty)
                     End If
 
-                    If (Not String.IsNullOrEmpty(CType(adds.Tables(0).Rows(0)("TelephoneNumber"), String))) Then
+                    If (Not String.IsNullOrEmpty(adds.Tables(0).Rows(0)("TelephoneNumber").ToString())) Then
                         reportSettings.ReportParameter.Add("@telno", adds.Tables(0).Rows(0)("TelephoneNumber").ToString())
                     Else
                         reportSettings.ReportParameter.Add("@telno", String.Empty)
                     End If
 
-                    If (Not String.IsNullOrEmpty(CType(adds.Tables(0).Rows(0)("accountStatusCode"), String))) Then
+                    If (Not String.IsNullOrEmpty(adds.Tables(0).Rows(0)("accountStatusCode").ToString())) Then
                         reportSettings.ReportParameter.Add("AccountStatus", adds.Tables(0).Rows(0)("accountStatusCode").ToString())
                     Else
                         reportSettings.ReportParameter.Add("AccountStatus", String.Empty)
                     End If
 
-                    If (Not String.IsNullOrEmpty(CType(adds.Tables(0).Rows(0)("CurrencyCode"), String))) Then
+                    If (Not String.IsNullOrEmpty(adds.Tables(0).Rows(0)("CurrencyCode").ToString())) Then
                         reportSettings.ReportParameter.Add("CurrCode", adds.Tables(0).Rows(0)("CurrencyCode").ToString())
                     Else
                         reportSettings.ReportParameter.Add("CurrCode", String.Empty)
                     End If
 
-                    If (Not String.IsNullOrEmpty(CType(adds.Tables(0).Rows(0)("CurrencyDescription"), String))) Then
+                    If (Not String.IsNullOrEmpty(adds.Tables(0).Rows(0)("CurrencyDescription").ToString())) Then
                         reportSettings.ReportParameter.Add("CurrDesc", adds.Tables(0).Rows(0)("CurrencyDescription").ToString())
                     Else
                         reportSettings.ReportParameter.Add("CurrDesc", String.Empty)
@@ -804,7 +809,7 @@ Partial Public Class AdminDetails
             Dim smtpclientString As String = dsEmailConfig.Tables(0).Rows(0)("SmtpClient").ToString()
             mailClient.Credentials = New System.Net.NetworkCredential(username, password)
             mailClient.Host = smtpclientString
-            mailClient.EnableSsl = False
+            mailClient.EnableSsl = True
             mailClient.Send(mail)
 
             attachmentObj.Dispose()

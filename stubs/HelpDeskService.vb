@@ -2,7 +2,7 @@
 ' It answers the calls the page makes from its own data file, HelpDeskData.xml beside this file,
 ' which the HelpDeskDataFile app setting names, relative to the site's folder. The
 ' transactions' dates are given in days before the date the site runs on, and balances are
-' computed from the transactions.
+' computed from the transactions. An attribute left out of a record is answered as a database null.
 
 Namespace Global.MelleLio.WsHelpDesk.Proxy
 
@@ -166,7 +166,7 @@ Namespace Global.MelleLio.WsHelpDesk.Proxy
             Dim a As DataRow = Account(orgElementId, accountId)
             Dim c As DataRow = Client(a("ClientId"))
             Dim result As DataTable = Table("Address", "Address", "TelephoneNumber", "accountStatusCode", "CurrencyCode", "CurrencyDescription")
-            result.Rows.Add(String.Join(", ", {c("AddressLine1"), c("AddressLine2"), c("CityName"), c("Country")}.Where(Function(p) p.ToString() <> "")), c("Telephone1").ToString(), a("AccountStatusCode").ToString(), a("CurrencyCode").ToString(), a("CurrencyDescription").ToString())
+            result.Rows.Add(String.Join(", ", {c("AddressLine1"), c("AddressLine2"), c("CityName"), c("Country")}.Where(Function(p) p.ToString() <> "")), c("Telephone1"), a("AccountStatusCode"), a("CurrencyCode"), a("CurrencyDescription"))
             Return Answer(result)
         End Function
 

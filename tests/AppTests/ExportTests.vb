@@ -24,4 +24,14 @@ Public Class ExportTests
         Assert.Equal("xref", Text.Encoding.ASCII.GetString(browser.Body, xref, 4))
     End Sub
 
+    <Fact>
+    Public Sub ExportWorksWhenTheClientHasNoTelephone()
+        Dim browser As SiteBrowser = SiteBrowser.WithCustomer("jonas.berg")
+        browser.PostBack("uxStatementExportFormat", "uxStatementExportFormat", "5")
+        browser.Post("uxStatement", "Statement")
+        Dim file As String = browser.Post("uxExport", "Save as PDF")
+        Assert.Equal("application/pdf", browser.Response.Content.Headers.ContentType.MediaType)
+        Assert.Contains("Jonas Berg", file)
+    End Sub
+
 End Class
