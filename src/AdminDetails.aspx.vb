@@ -50,7 +50,7 @@ Partial Public Class AdminDetails
                 Response.Cache.SetCacheability(HttpCacheability.Server)
                 Response.Cache.SetAllowResponseInBrowserHistory(False)
                 If Not IsPostBack Then
-                    uxFromDate.Text = Date.Parse(Now.Date).AddDays(-10).Date
+                    uxFromDate.Text = Now.Date.AddDays(-10)
 
                     uxToDate.Text = Now.Date
 
@@ -81,11 +81,11 @@ Partial Public Class AdminDetails
                         hgid = uxaccountdetailsGV.Rows(i).Cells(0).FindControl("hidgridaccountId")
 
                         If rad.Checked = True Then
-                            id = Convert.ToInt64(Convert.ToInt32(uxaccountdetailsGV.DataKeys(i).Item("OrgElementId")))
+                            id = Convert.ToInt32(uxaccountdetailsGV.DataKeys(i).Item("OrgElementId"))
                         End If
                     Next
 
-                    IsClientEmailAvailable(Val(ViewState("AccountId")), Val(id))
+                    IsClientEmailAvailable(Val(ViewState("AccountId")), id)
 
                     If (Not String.IsNullOrEmpty(uxClientEmailAddress.Value)) Then
                         SendMail(uxClientEmailAddress.Value, errorMsg)
@@ -200,7 +200,7 @@ Partial Public Class AdminDetails
                 rad = uxaccountdetailsGV.Rows(i).Cells(0).FindControl("uxselectrdo")
 
                 hgid = uxaccountdetailsGV.Rows(i).Cells(0).FindControl("hidgridaccountId")
-                id = Convert.ToInt64(Convert.ToInt32(uxaccountdetailsGV.DataKeys(i).Item("OrgElementId")))
+                id = Convert.ToInt32(uxaccountdetailsGV.DataKeys(i).Item("OrgElementId"))
 
                 If rad.Checked = True Then
                     Dim accountClient As New MelleLio.WsHelpDesk.Proxy.ClientClient()
@@ -554,11 +554,11 @@ Partial Public Class AdminDetails
             rad = uxaccountdetailsGV.Rows(i).Cells(0).FindControl("uxselectrdo")
             hgid = uxaccountdetailsGV.Rows(i).Cells(0).FindControl("hidgridaccountId")
             If rad.Checked = True Then
-                id = Convert.ToInt64(Convert.ToInt32(uxaccountdetailsGV.DataKeys(i).Item("OrgElementId")))
+                id = Convert.ToInt32(uxaccountdetailsGV.DataKeys(i).Item("OrgElementId"))
             End If
         Next
 
-        IsClientEmailAvailable(Val(ViewState("AccountId")), Val(id))
+        IsClientEmailAvailable(Val(ViewState("AccountId")), id)
 
         If (Not String.IsNullOrEmpty(uxClientEmailAddress.Value)) Then
             If (ViewState("Ledger") IsNot Nothing) Then
@@ -575,7 +575,7 @@ Partial Public Class AdminDetails
 
         Session("CustomerId") = Nothing
         Session("Loginid") = Nothing
-        uxFromDate.Text = Date.Parse(Now.Date).AddDays(-10).Date
+        uxFromDate.Text = Now.Date.AddDays(-10)
 
         uxToDate.Text = Now.Date
 
@@ -609,7 +609,7 @@ Partial Public Class AdminDetails
 
                 rad = uxaccountdetailsGV.Rows(i).Cells(0).FindControl("uxselectrdo")
                 If rad.Checked = True Then
-                    m = Convert.ToInt64(Convert.ToInt32(uxaccountdetailsGV.DataKeys(i).Item("OrgElementId")))
+                    m = Convert.ToInt32(uxaccountdetailsGV.DataKeys(i).Item("OrgElementId"))
                 End If
             Next
 
@@ -876,7 +876,7 @@ Partial Public Class AdminDetails
                 rad = uxaccountdetailsGV.Rows(i).Cells(0).FindControl("uxselectrdo")
 
                 hgid = uxaccountdetailsGV.Rows(i).Cells(0).FindControl("hidgridaccountId")
-                id = Convert.ToInt64(Convert.ToInt32(uxaccountdetailsGV.DataKeys(i).Item("OrgElementId")))
+                id = Convert.ToInt32(uxaccountdetailsGV.DataKeys(i).Item("OrgElementId"))
 
                 If rad.Checked = True Then
                     Dim accountClient As New MelleLio.WsHelpDesk.Proxy.ClientClient()
