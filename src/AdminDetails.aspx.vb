@@ -733,8 +733,6 @@ Partial Public Class AdminDetails
         Catch ex As Exception
             uxMessageInfo.Visible = True
             uxMessageInfo.Text = ex.Message
-        Finally
-            Dim i As Integer = 0
         End Try
         reportSettings = Nothing
     End Sub
