@@ -411,9 +411,6 @@ Partial Public Class AdminDetails
     Protected Sub uxStatement_Click(ByVal sender As Object, ByVal e As EventArgs) Handles uxStatement.Click
 
         Dim dataSourceLedgerReport As DataSet
-        Dim ado As New AdDataAccessOptions()
-        Dim adDictionary As New Dictionary(Of String, Object)
-        Dim errorMsg As String = String.Empty
         dataSourceLedgerReport = New DataSet
         Try
             uxStatementGrid.DataSource = Nothing
@@ -592,10 +589,7 @@ Partial Public Class AdminDetails
                            , ByVal dataSourceLedgerReport As DataSet _
                            , ByVal exportFormat As Integer _
                            , Optional ByVal exportOption As String = "")
-        Dim ado As New AdDataAccessOptions()
-        Dim adDictionary As New Dictionary(Of String, Object)
         Dim adds As New DataSet()
-        Dim dsds As New DataSet()
         Dim reporterror As String = Nothing
         Dim reportPath As String
 
@@ -741,7 +735,6 @@ Partial Public Class AdminDetails
         Dim showValueDate As Boolean = False
         Dim ds As New DataSet
         Dim ado As New AdDataAccessOptions()
-        Dim sb As New Text.StringBuilder
         Try
             ado.Query = String.Format("SELECT isnull(Value,0) FROM dbo.g_BankVariables WHERE NAME = 'IS_APPLY_VALUEDATE_LOGIC'")
             ado.ConnectionInfo = New AdConnectionInfo(ViewState("Connection").ToString())
@@ -861,7 +854,6 @@ Partial Public Class AdminDetails
 
     Protected Function IsClientEmailAvailable(ByVal accountId As Integer, ByVal orgElementID As Integer) As Boolean
         Dim result As Boolean
-        Dim strMsg As New StringBuilder
         Dim ds As New DataSet
         Dim ds1 As New DataSet
         Dim validateEmail As Boolean = False
