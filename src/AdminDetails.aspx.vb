@@ -597,17 +597,17 @@ Partial Public Class AdminDetails
 
         Try
 
-            Dim m As Integer
+            Dim orgElementId As Integer
             Dim rad As RadioButton
             For i = 0 To uxaccountdetailsGV.Rows.Count - 1
 
                 rad = uxaccountdetailsGV.Rows(i).Cells(0).FindControl("uxselectrdo")
                 If rad.Checked = True Then
-                    m = Convert.ToInt32(uxaccountdetailsGV.DataKeys(i).Item("OrgElementId"))
+                    orgElementId = Convert.ToInt32(uxaccountdetailsGV.DataKeys(i).Item("OrgElementId"))
                 End If
             Next
 
-            adds = proxyClient.GetClientAddress(m, ViewState("AccountId"))
+            adds = proxyClient.GetClientAddress(orgElementId, ViewState("AccountId"))
 
             Dim branchName As String = String.Format("({0}) {1}", dtAccDetails.Rows(0)("BranchCode"), dtAccDetails.Rows(0)("BranchName"))
 
