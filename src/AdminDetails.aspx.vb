@@ -3,7 +3,6 @@ Imports System.Text
 Imports System.Web
 Imports System.Web.UI
 Imports System.Web.UI.WebControls
-Imports System.Collections.Generic
 Imports System.Net.Mail
 Imports Pelravia.Bank
 Imports System.Configuration
